@@ -64,8 +64,9 @@ Public Class Dialog1
             sStyleSheet = " -stylesheet """ & sStyleSheet & Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\etool\style_c2.css"""
         End If
 
-        ' Label2 holds the document path copied from Form2 and goes last, quoted.
-        info.Arguments = "-jar """ & ZdrojovaCesta & "\writer2latex.jar"" -epub " & sStyleSheet & " -config """ & sConfigPath & """ """ & Label2.Text & """"
+        ' Label2 holds the document path copied from Form2 and goes last, quoted. Java gets the
+        ' paths with the system's own separator.
+        info.Arguments = ("-jar """ & ZdrojovaCesta & "\writer2latex.jar"" -epub " & sStyleSheet & " -config """ & sConfigPath & """ """ & Label2.Text & """").Replace("\", Path.DirectorySeparatorChar)
         myProcess.StartInfo = info
         myProcess.Start()
         Dim myOutput As StreamReader = myProcess.StandardOutput

@@ -10,7 +10,7 @@ Partial Public Class Form2
     ''' the Word version, reloads saved options from config.xml, probes Calibre, and finally calls
     ''' otevridoc.
     ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim slinka As String
         Dim config As String
         Dim local As String
@@ -33,8 +33,12 @@ Partial Public Class Form2
 
 
         ' Each default file is copied from the program folder only when the user's copy is
-        ' missing, so saved helper paths are never overwritten. File.Copy does not create the
-        ' etool folder, so it must already exist.
+        ' missing, so saved helper paths and options are never overwritten. The etool folder is
+        ' created on the first start.
+        System.IO.Directory.CreateDirectory(local & "\etool")
+        If System.IO.File.Exists(local & "\etool\config.xml") = False Then
+            System.IO.File.Copy(My.Application.Info.DirectoryPath & "\config.xml", local & "\etool\config.xml", True)
+        End If
         If System.IO.File.Exists(local & "\etool\ofiice.ini") = False Then
             System.IO.File.Copy(My.Application.Info.DirectoryPath & "\ofiice.ini", local & "\etool\ofiice.ini", True)
         End If
@@ -206,17 +210,17 @@ Partial Public Class Form2
 
 
                 ' The radio buttons share a group, so if several lines match, the one read last
-                ' stays checked.
-                If slinka.Contains("formatting") And slinka.Contains("convert_all") Then
+                ' stays checked. The quoted name keeps the table_formatting line out.
+                If slinka.Contains("""formatting""") And slinka.Contains("convert_all") Then
                     RadioButton6.Checked = True
                 End If
-                If slinka.Contains("formatting") And slinka.Contains("ignore_hard") Then
+                If slinka.Contains("""formatting""") And slinka.Contains("ignore_hard") Then
                     RadioButton5.Checked = True
                 End If
-                If slinka.Contains("formatting") And slinka.Contains("ignore_styles") Then
+                If slinka.Contains("""formatting""") And slinka.Contains("ignore_styles") Then
                     RadioButton4.Checked = True
                 End If
-                If slinka.Contains("formatting") And slinka.Contains("ignore_all") Then
+                If slinka.Contains("""formatting""") And slinka.Contains("ignore_all") Then
                     RadioButton7.Checked = True
                 End If
 
@@ -420,8 +424,8 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' This rewrites config.xml in full, but only when the file already exists; it never creates
-    ''' it. Load reads back every line written here by substring, so option names and the "0" suffix
+    ''' This rewrites config.xml in full, but only when the file already exists; Form2_Load copies
+    ''' the default one in on the first start. Load reads back every line written here by substring, so option names and the "0" suffix
     ''' must stay in step with Form2_Load.
     ''' </summary>
     Private Sub zmeny()

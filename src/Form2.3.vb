@@ -34,7 +34,7 @@ Partial Public Class Form2
             File.Copy(Label3.Text, Path.GetDirectoryName(Label3.Text) & "\tmp" & Path.GetExtension(Label3.Text), True)
             text = Path.GetDirectoryName(Label3.Text) & "\tmp" & Path.GetExtension(Label3.Text)
 
-            procin.Arguments = "  --headless " & " --convert-to odt " & Chr(34) & text & Chr(34)
+            procin.Arguments = "  --headless " & " --convert-to odt " & Chr(34) & text.Replace("\", Path.DirectorySeparatorChar) & Chr(34)
 
             proces.StartInfo = procin
             RichTextBox1.Text = "Převod ODT"
@@ -479,7 +479,8 @@ Partial Public Class Form2
                     ' book.opf is preferred. content.opf is read only when book.opf was not
                     ' extracted.
                     If File.Exists(cesta) Then
-                        nactiopf(cesta)
+                        OpenFileDialog5.FileName = cesta
+                        nactiopf()
                         Try
                             System.IO.Directory.Delete(promena(1), True)
                         Catch ex As Exception
@@ -487,7 +488,8 @@ Partial Public Class Form2
                     Else
                         cesta = nadresar(1) & "\OEBPS\content.opf"
                         If File.Exists(cesta) Then
-                            nactiopf(cesta)
+                            OpenFileDialog5.FileName = cesta
+                            nactiopf()
                         End If
                     End If
 

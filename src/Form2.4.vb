@@ -95,14 +95,14 @@ Partial Public Class Form2
                 If s.Contains("name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>") Then
                     s = s.Replace("<meta content=", Nothing)
                     s = s.Replace(" name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>", Nothing)
-                    s = s.Replace(Chr(34), Nothing)
+                    s = s.Replace(Chr(34), "")
                     RichTextBox7.Text = s.Trim
                 End If
 
                 If s.Contains("name=" & Chr(34) & "calibre:series" & Chr(34) & "/>") Then
                     s = s.Replace("<meta content=", Nothing)
                     s = s.Replace(" name=" & Chr(34) & "calibre:series" & Chr(34) & "/>", Nothing)
-                    s = s.Replace(Chr(34), Nothing)
+                    s = s.Replace(Chr(34), "")
                     RichTextBox6.Text = s.Trim
                 End If
 
@@ -154,6 +154,7 @@ Partial Public Class Form2
 
                     If System.IO.File.Exists(directory) Then
                         tx = zapisopf1(directory)
+                        If tx Is Nothing Then Exit Try
                         zip1.RemoveEntry("\OEBPS\book.opf")
                         zip1.AddEntry("\OEBPS\book.opf", tx, System.Text.Encoding.UTF8)
                         zip1.Save()
@@ -169,6 +170,7 @@ Partial Public Class Form2
 
                         If System.IO.File.Exists(directory) Then
                             tx = zapisopf1(directory)
+                            If tx Is Nothing Then Exit Try
                             zip1.RemoveEntry("\OEBPS\content.opf")
                             zip1.AddEntry("\OEBPS\content.opf", tx, System.Text.Encoding.UTF8)
                             zip1.Save()
@@ -257,7 +259,7 @@ Partial Public Class Form2
             radek = radek & "<dc:language>cs</dc:language>" & Environment.NewLine
             ' Everything from "<metadata" up to, but not including, "</metadata" is swapped for
             ' radek, so the file's own closing tag closes the new block. If either tag is missing,
-            ' Substring throws and the empty Catch returns Nothing.
+            ' Substring throws and the empty Catch returns Nothing, and zapisopf leaves the EPUB.
             ib = txs.IndexOf("<metadata")
             ie = txs.IndexOf("</metadata")
             tx = txs.Substring(ib, ie - ib)
@@ -316,7 +318,7 @@ Partial Public Class Form2
             ' Copies the source to tmp plus its extension in the same folder, overwriting an
             ' earlier copy.
             IO.File.Copy(Label3.Text, System.IO.Path.GetDirectoryName(Label3.Text) & "\tmp" & System.IO.Path.GetExtension(Label3.Text), True)
-            startinfo.Arguments = " " & Label4.Text
+            startinfo.Arguments = " " & Chr(34) & Label4.Text.Replace("\", System.IO.Path.DirectorySeparatorChar) & Chr(34)
 
             ODTwin.StartInfo = startinfo
             ODTwin.Start()
@@ -371,14 +373,15 @@ Partial Public Class Form2
         With wa
             .Selection.Find.ClearFormatting()
             .Selection.Find.Replacement.ClearFormatting()
+            .Selection.Find.Execute(FindText:=co, MatchWildcards:=True, ReplaceWith:=zaco, Replace:=Microsoft.Office.Interop.Word.WdReplace.wdReplaceAll)
         End With
 
     End Sub
 
     ''' <summary>
-    ''' Reads styles1.css from the temp folder, so it must already be extracted there. Single quotes
-    ''' become double quotes, the entry is replaced in the EPUB, and then the temp folder is
-    ''' deleted.
+    ''' Reads styles1.css from the temp folder, where Form5 has extracted it. Single quotes become
+    ''' double quotes, the entry is replaced in the EPUB under the name the pages link to, and then
+    ''' the temp folder is deleted and Form5 closed.
     ''' </summary>
     Public Sub Fontuvozov()
 
@@ -390,7 +393,7 @@ Partial Public Class Form2
         rozd(0) = epub
         rozd(1) = System.IO.Path.GetTempPath() & "tmp0110301"
         svjm = ""
-        svjm = rozd(1) + "\OEBPS\Styles\styles1.css"
+        svjm = rozd(1) + "\OEBPS\styles\styles1.css"
         rozd(1) = System.IO.Path.GetDirectoryName(svjm) & "tmp0110301"
 
         If System.IO.File.Exists(epub) Then
@@ -400,16 +403,16 @@ Partial Public Class Form2
                 ' Nothing here catches a missing file, so ReadAllText throws to the caller.
                 txs = System.IO.File.ReadAllText(svjm)
                 txs = txs.Replace("'", Chr(34))
-                zip1.RemoveEntry("OEBPS/Styles/styles1.css")
-                zip1.AddEntry("OEBPS/Styles/styles1.css", txs, System.Text.Encoding.UTF8)
+                zip1.RemoveEntry("OEBPS/styles/styles1.css")
+                zip1.AddEntry("OEBPS/styles/styles1.css", txs, System.Text.Encoding.UTF8)
                 zip1.Save()
             End Using
         End If
         Try
 
             System.IO.Directory.Delete(rozd(1), True)
-            ' Reached only when the delete succeeds, so the form stays open if the delete fails.
-            Me.Close()
+            ' Reached only when the delete succeeds, so Form5 stays open if the delete fails.
+            Form5.Close()
         Catch ex As Exception
         End Try
 

@@ -61,9 +61,8 @@ Partial Public Class Form2
             ' The button is hidden once a valid path is saved, so it can be picked only once while
             ' this form is open.
             Button1.Visible = False
-            ' The "etool" folder under LocalApplicationData must already exist, or this
-            ' constructor throws. Any earlier content of java.ini is replaced, and the file holds
-            ' only the chosen path.
+            ' Form2_Load has created the "etool" folder under LocalApplicationData. Any earlier
+            ' content of java.ini is replaced, and the file holds only the chosen path.
             Dim objWriter As New System.IO.StreamWriter(path + "\etool\java.ini")
             objWriter.Write(OpenFileDialog1.FileName)
             objWriter.Close()
@@ -86,7 +85,7 @@ Partial Public Class Form2
     ''' Each delete sits in its own Try, so a locked or unreadable file does not stop the other
     ''' four. A file that does not exist is not an error for File.Delete.
     ''' </summary>
-    Private Sub Form2_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Try
                 ' Label3.Text is treated as the working file's path, and the temporary files sit

@@ -1,0 +1,117 @@
+Public Class ConversionTests
+    Private Shared Function Chapters(epub As String) As String
+        Return String.Join(vbLf, Desk.Entries(epub).Where(Function(name) name.EndsWith(".xhtml")).Select(Function(name) Desk.Read(epub, name)))
+    End Function
+
+    Private Shared Sub ToOdt(d As Desk, ParamArray paragraphs() As String)
+        d.Open(d.Document("kniha", paragraphs))
+        d.Main.RadioButton20.Checked = True
+        d.Main.Button4.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub OfficeSuiteConvertsTheDocumentToOdt()
+        Desk.Run(Sub(d)
+                     ToOdt(d, "První odstavec", "Druhý odstavec")
+                     Dim content As String = Desk.Read(Path.Combine(d.Docs, "tmp.odt"), "content.xml")
+                     Assert.Contains("První odstavec", content)
+                     Assert.Contains("Druhý odstavec", content)
+                     Assert.True(d.Main.Button5.Enabled)
+                     Assert.True(d.Main.Panel1.Enabled)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Button6MakesTheEpubBesideTheDocument()
+        Desk.Run(Sub(d)
+                     ToOdt(d, "První odstavec", "Druhý odstavec")
+                     d.Main.Button6.PerformClick()
+                     Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
+                     Assert.Contains("Druhý odstavec", Chapters(epub))
+                     Assert.False(File.Exists(Path.Combine(d.Docs, "tmp.epub")))
+                     Assert.Equal(epub, EbookTool.My.MyProject.Forms.Form1.Label1.Text.Replace("\"c, "/"c))
+                     Assert.True(d.Main.Button11.Enabled And d.Main.Button13.Enabled And d.Main.GroupBox10.Enabled)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsAreSavedAndComeBackAtTheNextStart()
+        Desk.Run(Sub(d)
+                     d.Open()
+                     d.Main.CheckBox2.Checked = True
+                     d.Main.NumericUpDown1.Value = 55
+                     d.Main.RadioButton4.Checked = True
+                     d.Main.RadioButton14.Checked = True
+                     d.Main.ComboBox1.SelectedIndex = 10
+                     d.Invoke("zmeny")
+                     Dim config As String = File.ReadAllText(Path.Combine(d.Etool, "config.xml"))
+                     Assert.Contains("<option name=""image_split"" value=""550"" />", config)
+                     Assert.Contains("<option name=""formatting"" value=""ignore_styles"" />", config)
+                     Assert.Contains("<option name=""split_level"" value=""10"" />", config)
+                     d.Restart()
+                     Assert.True(d.Main.CheckBox2.Checked)
+                     Assert.Equal(55D, d.Main.NumericUpDown1.Value)
+                     Assert.True(d.Main.RadioButton4.Checked)
+                     Assert.Equal(10, d.Main.ComboBox1.SelectedIndex)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PresetOneHandsStyleC1ToWriter2latex()
+        Desk.Run(Sub(d)
+                     ToOdt(d, "Text")
+                     d.Main.ComboBox3.SelectedIndex = 1
+                     Assert.True(d.Main.CheckBox9.Checked)
+                     d.Main.Button6.PerformClick()
+                     Assert.Contains("text-indent: 1.5em", Desk.Read(Path.Combine(d.Docs, "kniha.epub"), "OEBPS/styles/styles.css"))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Button16RunsTheWholeChain()
+        Desk.Run(Sub(d)
+                     d.Open(d.Document("kniha", "Celý řetěz"))
+                     d.Main.RadioButton20.Checked = True
+                     d.Main.Button16.PerformClick()
+                     Assert.Contains("Celý řetěz", Chapters(Path.Combine(d.Docs, "kniha.epub")))
+                     Assert.True(d.Main.GroupBox10.Enabled)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Button5OpensTheOdtInTheOfficeSuiteAndWaits()
+        Desk.Run(Sub(d)
+                     ToOdt(d, "Text")
+                     Dim office As String = d.Recorder("soffice")
+                     GC.Collect()
+                     GC.WaitForPendingFinalizers()
+                     File.WriteAllText(Path.Combine(d.Etool, "ofiice.ini"), office)
+                     d.Main.Button5.PerformClick()
+                     Assert.Equal({d.Docs, Path.Combine(d.Docs, "tmp.odt")}, File.ReadAllLines(office & ".log"))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingRemovesTheTemporaryFiles()
+        Desk.Run(Sub(d)
+                     ToOdt(d, "Text")
+                     Assert.True(File.Exists(Path.Combine(d.Docs, "tmp.odt")))
+                     d.Main.Button10.PerformClick()
+                     Assert.False(File.Exists(Path.Combine(d.Docs, "tmp.odt")) Or File.Exists(Path.Combine(d.Docs, "tmp.docx")))
+                     Assert.True(File.Exists(Path.Combine(d.Docs, "kniha.docx")))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ADocumentTheOfficeSuiteCannotReadEndsInAnError()
+        Desk.Run(Sub(d)
+                     Dim broken As String = Path.Combine(d.Docs, "rozbity.docx")
+                     File.WriteAllText(broken, "PK" & Chr(3) & Chr(4) & "nic")
+                     d.Open(broken)
+                     d.Main.RadioButton20.Checked = True
+                     d.Main.Button4.PerformClick()
+                     Assert.Equal({"Chyba při převodu; zkontrolujte dokument"}, d.Messages)
+                     Assert.False(d.Main.Button6.Enabled)
+                 End Sub)
+    End Sub
+End Class

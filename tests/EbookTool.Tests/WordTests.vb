@@ -1,0 +1,48 @@
+Public Class WordTests
+    <Fact>
+    Public Sub WordConversionPutsNoBreakSpacesAfterOneLetterWords()
+        Desk.Run(Sub(d)
+                     d.Open(d.Document("kniha", "# Kapitola", "jdu k domu", "V lese je u nás"))
+                     Assert.True(d.Main.RadioButton19.Checked)
+                     d.Main.Button4.PerformClick()
+                     Dim content As String = Desk.Read(Path.Combine(d.Docs, "tmp.odt"), "content.xml")
+                     For Each words As String In {"k domu", "V lese", "u nás"}
+                         Assert.Contains(words.Replace(" ", ChrW(160)), content)
+                         Assert.DoesNotContain(words, content)
+                     Next
+                     Assert.True(d.Main.Button6.Enabled)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WordContentsListReachesTheEpub()
+        Desk.Run(Sub(d)
+                     d.Open(d.Document("kniha", "# Jaro", "Text", "# Léto", "Text"))
+                     d.Main.CheckBox8.Checked = True
+                     d.Main.Button4.PerformClick()
+                     d.Main.Button6.PerformClick()
+                     Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
+                     Dim pages As String = String.Join(vbLf, Desk.Entries(epub).Where(Function(name) name.EndsWith(".xhtml")).Select(Function(name) Desk.Read(epub, name)))
+                     Assert.Matches("<a href=""[^""]*"">Jaro</a>", pages)
+                     Assert.Matches("<a href=""[^""]*"">Léto</a>", pages)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Form5AdjustsTheFontsOfTheNewEpubAndCloses()
+        Desk.Run(Sub(d)
+                     d.Open(d.Document("kniha", "Text"))
+                     d.Main.CheckBox10.Checked = True
+                     d.Main.Button4.PerformClick()
+                     d.Main.Button6.PerformClick()
+                     Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
+                     Dim styles As String = Desk.Read(epub, "OEBPS/styles/styles1.css")
+                     Assert.Contains("font-family:""", styles)
+                     Assert.DoesNotContain("'", styles)
+                     Assert.Contains("href=""styles/styles1.css""", Desk.Read(epub, "OEBPS/book.opf"))
+                     Assert.Contains("href=""styles/styles1.css""", Desk.Read(epub, "OEBPS/chapter.xhtml"))
+                     Assert.False(EbookTool.My.MyProject.Forms.Form5.Visible)
+                     Assert.True(d.Main.Visible And Not d.Main.IsDisposed)
+                 End Sub)
+    End Sub
+End Class

@@ -22,7 +22,9 @@ Partial Class Form5
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'Label1
@@ -33,6 +35,10 @@ Partial Class Form5
         Me.Label1.Size = New System.Drawing.Size(250, 13)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Upravuji písma ve stylech knihy…"
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 200
         '
         'Form5
         '
@@ -52,4 +58,5 @@ Partial Class Form5
 
     End Sub
     Friend WithEvents Label1 As Label
+    Friend WithEvents Timer1 As Timer
 End Class

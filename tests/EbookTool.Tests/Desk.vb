@@ -50,7 +50,7 @@ Friend Class Desk
                          finished.Set()
                      End Try
                  End Sub)
-        finished.Wait()
+        If Not finished.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The window did not come back.")
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 

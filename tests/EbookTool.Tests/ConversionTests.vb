@@ -1,8 +1,4 @@
 Public Class ConversionTests
-    Private Shared Function Chapters(epub As String) As String
-        Return String.Join(vbLf, Desk.Entries(epub).Where(Function(name) name.EndsWith(".xhtml")).Select(Function(name) Desk.Read(epub, name)))
-    End Function
-
     Private Shared Sub ToOdt(d As Desk, ParamArray paragraphs() As String)
         d.Open(d.Document("kniha", paragraphs))
         d.Main.RadioButton20.Checked = True
@@ -27,7 +23,7 @@ Public Class ConversionTests
                      ToOdt(d, "První odstavec", "Druhý odstavec")
                      d.Main.Button6.PerformClick()
                      Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
-                     Assert.Contains("Druhý odstavec", Chapters(epub))
+                     Assert.Contains("Druhý odstavec", Desk.Pages(epub))
                      Assert.False(File.Exists(Path.Combine(d.Docs, "tmp.epub")))
                      Assert.Equal(epub, EbookTool.My.MyProject.Forms.Form1.Label1.Text.Replace("\"c, "/"c))
                      Assert.True(d.Main.Button11.Enabled And d.Main.Button13.Enabled And d.Main.GroupBox10.Enabled)
@@ -73,7 +69,7 @@ Public Class ConversionTests
                      d.Open(d.Document("kniha", "Celý řetěz"))
                      d.Main.RadioButton20.Checked = True
                      d.Main.Button16.PerformClick()
-                     Assert.Contains("Celý řetěz", Chapters(Path.Combine(d.Docs, "kniha.epub")))
+                     Assert.Contains("Celý řetěz", Desk.Pages(Path.Combine(d.Docs, "kniha.epub")))
                      Assert.True(d.Main.GroupBox10.Enabled)
                  End Sub)
     End Sub

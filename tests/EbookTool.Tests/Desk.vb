@@ -143,6 +143,11 @@ Friend Class Desk
         End Using
     End Function
 
+    ''' <summary>The text of all the book's pages.</summary>
+    Public Shared Function Pages(epub As String) As String
+        Return String.Join(vbLf, Entries(epub).Where(Function(name) name.EndsWith(".xhtml")).Select(Function(name) Read(epub, name)))
+    End Function
+
     Public Shared Function Entries(zip As String) As List(Of String)
         Using archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zip)
             Return archive.EntryFileNames.ToList()

@@ -22,7 +22,7 @@ Public Class WordTests
                      d.Main.Button4.PerformClick()
                      d.Main.Button6.PerformClick()
                      Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
-                     Dim pages As String = String.Join(vbLf, Desk.Entries(epub).Where(Function(name) name.EndsWith(".xhtml")).Select(Function(name) Desk.Read(epub, name)))
+                     Dim pages As String = Desk.Pages(epub)
                      Assert.Matches("<a href=""[^""]*"">Jaro</a>", pages)
                      Assert.Matches("<a href=""[^""]*"">Léto</a>", pages)
                  End Sub)

@@ -425,8 +425,8 @@ Partial Public Class Form2
 
     ''' <summary>
     ''' This rewrites config.xml in full, but only when the file already exists; Form2_Load copies
-    ''' the default one in on the first start. Load reads back every line written here by substring, so option names and the "0" suffix
-    ''' must stay in step with Form2_Load.
+    ''' the default one in on the first start. Load reads back every line written here by
+    ''' substring, so option names and the "0" suffix must stay in step with Form2_Load.
     ''' </summary>
     Private Sub zmeny()
         Dim local As String

@@ -100,9 +100,10 @@ Public Class Find
     ''' </summary>
     Public Function Execute(Optional FindText As Object = Nothing, Optional MatchWildcards As Object = Nothing,
                             Optional ReplaceWith As Object = Nothing, Optional Replace As Object = Nothing) As Boolean
-        Dim pattern As String = If(MatchWildcards IsNot Nothing AndAlso CBool(MatchWildcards), CStr(FindText).Replace("[!", "[^"), Regex.Escape(CStr(FindText)))
+        Dim wildcards As Boolean = MatchWildcards IsNot Nothing AndAlso CBool(MatchWildcards)
+        Dim pattern As String = If(wildcards, CStr(FindText).Replace("[!", "[^"), Regex.Escape(CStr(FindText)))
         Dim replaceText As String = If(ReplaceWith Is Nothing, "", CStr(ReplaceWith).Replace("$", "$$"))
-        If MatchWildcards IsNot Nothing AndAlso CBool(MatchWildcards) Then replaceText = Regex.Replace(replaceText, "\\([1-9])", "$${$1}")
+        If wildcards Then replaceText = Regex.Replace(replaceText, "\\([1-9])", "$${$1}")
         Dim how As WdReplace = If(Replace Is Nothing, WdReplace.wdReplaceNone, CType(Replace, WdReplace))
         Return word.ActiveDocument.Replace(New Regex(pattern), replaceText, how)
     End Function

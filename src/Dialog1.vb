@@ -14,7 +14,7 @@ Public Class Dialog1
 
         ' Matches by process name, so every running java process is stopped, not only the
         ' converter started here.
-        For Each proc In Process.GetProcesses
+        For Each proc In Process.GetProcessesByName("java")
 
             If (proc.ProcessName = "java") Then
                 proc.Kill()

@@ -110,4 +110,41 @@ Public Class ConversionTests
                      Assert.False(d.Main.Button6.Enabled)
                  End Sub)
     End Sub
+
+    <Fact>
+    Public Sub CancelStopsTheConverterWhileOtherProgramsComeAndGo()
+        Desk.Run(Sub(d)
+                     ToOdt(d, Enumerable.Repeat("Dlouhý odstavec, který převod zdrží.", 3000).ToArray())
+                     Dim before As Integer() = Process.GetProcessesByName("java").Select(Function(java) java.Id).ToArray()
+                     Dim converters As Process() = {}
+                     Dim failure As Exception = Nothing
+                     Dim churn As Process() = Enumerable.Range(0, 2).Select(Function(number) Process.Start(New ProcessStartInfo("sh", "-c ""while :; do /bin/true; done""") With {.UseShellExecute = False})).ToArray()
+                     Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", "-Xint")
+                     Using watch As New System.Windows.Forms.Timer With {.Interval = 200}
+                         AddHandler watch.Tick, Sub()
+                                                    converters = Process.GetProcessesByName("java").Where(Function(java) Not before.Contains(java.Id)).ToArray()
+                                                    Dim dialog As EbookTool.Dialog1 = Application.OpenForms.OfType(Of EbookTool.Dialog1).FirstOrDefault()
+                                                    If dialog Is Nothing Or converters.Length = 0 Then Return
+                                                    watch.Stop()
+                                                    Try
+                                                        dialog.Cancel_Button.PerformClick()
+                                                    Catch ex As Exception
+                                                        failure = ex
+                                                    End Try
+                                                End Sub
+                         watch.Start()
+                         Try
+                             d.Main.Button6.PerformClick()
+                         Finally
+                             Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", Nothing)
+                             Array.ForEach(churn, Sub(running) running.Kill())
+                         End Try
+                     End Using
+                     Assert.Null(failure)
+                     Assert.NotEmpty(converters)
+                     Assert.All(converters, Sub(java) Assert.True(java.HasExited))
+                     Assert.False(File.Exists(Path.Combine(d.Docs, "kniha.epub")))
+                     Assert.Equal({"Chyba při převodu"}, d.Messages)
+                 End Sub)
+    End Sub
 End Class

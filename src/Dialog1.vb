@@ -4,6 +4,8 @@ Imports System.IO
 
 Public Class Dialog1
 
+    Private myProcess As Process
+
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -12,15 +14,18 @@ Public Class Dialog1
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Dim proc As Process
 
-        ' Matches by process name, so every running java process is stopped, not only the
-        ' converter started here.
+        ' Only the converter started here is stopped; other java programs keep running.
         For Each proc In Process.GetProcessesByName("java")
 
-            If (proc.ProcessName = "java") Then
+            If (proc.Id = myProcess.Id) Then
                 proc.Kill()
+                proc.WaitForExit()
             End If
 
         Next
+        ' writer2latex opens tmp.epub beside tmp.odt early on, so a stopped conversion leaves an
+        ' unfinished book there; it is removed.
+        File.Delete(Path.ChangeExtension(Label2.Text, ".epub"))
         BackgroundWorker1.CancelAsync()
         BackgroundWorker1.Dispose()
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
@@ -46,9 +51,9 @@ Public Class Dialog1
         Dim proDirectory As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         Dim ZdrojovaCesta As String = My.Application.Info.DirectoryPath
         ' The first line of java.ini names the java executable to run.
-        Dim JavaPath As String = New StreamReader(proDirectory & "\etool\java.ini").ReadLine
+        Dim JavaPath As String = File.ReadLines(proDirectory & "\etool\java.ini").FirstOrDefault
         Dim info As New ProcessStartInfo
-        Dim myProcess As New Process
+        myProcess = New Process
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.RedirectStandardError = True
@@ -69,6 +74,8 @@ Public Class Dialog1
         info.Arguments = ("-jar """ & ZdrojovaCesta & "\writer2latex.jar"" -epub " & sStyleSheet & " -config """ & sConfigPath & """ """ & Label2.Text & """").Replace("\", Path.DirectorySeparatorChar)
         myProcess.StartInfo = info
         myProcess.Start()
+        ' Standard error is drained in the background, so a converter that logs much can't block.
+        myProcess.BeginErrorReadLine()
         Dim myOutput As StreamReader = myProcess.StandardOutput
         ' Reading standard output to the end blocks until the converter exits, so the worker stays
         ' busy for the whole conversion.

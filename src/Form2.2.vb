@@ -86,7 +86,7 @@ Partial Public Class Form2
         reader4.Close()
         reader4.Dispose()
         ' This runs only when two or more WINWORD processes are found, and it asks once for each
-        ' running process.
+        ' running process until the user refuses, which closes the window.
         If Process.GetProcessesByName("WINWORD").Length > 1 Then
             For Each clsProcess As Process In Process.GetProcessesByName("WINWORD")
                 If MsgBox("Je nutné ukončit běžící procesy wordu; ukončit je? Rozpracované dokumenty NEBUDOU ULOŽENY!!!", MsgBoxStyle.OkCancel) = vbOK Then
@@ -99,6 +99,7 @@ Partial Public Class Form2
                 Else
                     MsgBox("Uložte všechny dokumenty a spusťte převodník znovu")
                     Me.Close()
+                    Exit Sub
                 End If
             Next
         End If
@@ -363,6 +364,8 @@ Partial Public Class Form2
         Try
             proces.StartInfo = startinfo
             proces.Start()
+            proces.BeginOutputReadLine()
+            proces.BeginErrorReadLine()
             proces.WaitForExit()
 
             Label15.Text = "Calibre OK"

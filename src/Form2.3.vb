@@ -17,7 +17,7 @@ Partial Public Class Form2
         cesta = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         ' The first line of ofiice.ini must hold the office suite executable used for headless
         ' conversion.
-        soub = New StreamReader(cesta & "\etool\ofiice.ini").ReadLine
+        soub = File.ReadLines(cesta & "\etool\ofiice.ini").FirstOrDefault
 
         If RadioButton20.Checked = True Then
             Dim procin As New ProcessStartInfo
@@ -39,8 +39,9 @@ Partial Public Class Form2
             proces.StartInfo = procin
             RichTextBox1.Text = "Převod ODT"
             proces.Start()
-            ' Standard output is read to the end before WaitForExit. Waiting first can block
-            ' once the output pipe fills.
+            ' Standard output is read to the end before WaitForExit, and standard error drained in
+            ' the background. Waiting first can block once an output pipe fills.
+            proces.BeginErrorReadLine()
             data = proces.StandardOutput.ReadToEnd
             RichTextBox1.Text = data & Environment.NewLine & RichTextBox1.Text
             RichTextBox1.Refresh()
@@ -192,6 +193,7 @@ Partial Public Class Form2
         Catch ex As Exception
             MsgBox("Chyba při převodu")
             PictureBox5.Image = My.Resources.agt_softwareD_256
+            Return
         End Try
         PictureBox5.Image = My.Resources.apply_256
 
@@ -214,7 +216,7 @@ Partial Public Class Form2
         Dim soub As String
         Dim cesta = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         ' The first line of sigil.ini must hold the Sigil executable path.
-        soub = New StreamReader(cesta & "\etool\sigil.ini").ReadLine
+        soub = File.ReadLines(cesta & "\etool\sigil.ini").FirstOrDefault
 
         Dim cesta2 As String
         Dim proces As New Process
@@ -235,6 +237,8 @@ Partial Public Class Form2
         proces.StartInfo = procin
         Try
             proces.Start()
+            proces.BeginOutputReadLine()
+            proces.BeginErrorReadLine()
             ' WaitForExit blocks this form until the editor is closed.
             proces.WaitForExit()
         Catch ex As Exception
@@ -272,6 +276,8 @@ Partial Public Class Form2
         proces.StartInfo = procin
         Try
             proces.Start()
+            proces.BeginOutputReadLine()
+            proces.BeginErrorReadLine()
             proces.WaitForExit()
         Catch ex As Exception
             MsgBox("Editor Calibre nenalezen")
@@ -523,7 +529,7 @@ Partial Public Class Form2
 
             OpenFileDialog5.ShowDialog()
             If File.Exists(OpenFileDialog5.FileName) Then
-                Label2.Text = OpenFileDialog2.FileName
+                Label2.Text = OpenFileDialog5.FileName
                 CheckBox5.Enabled = True
                 CheckBox5.Checked = True
                 nactiopf()

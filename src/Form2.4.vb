@@ -12,7 +12,7 @@ Partial Public Class Form2
 
     ''' <summary>
     ''' Reads the OPF line by line, so a field is recognised only when its element starts and ends
-    ''' on one line. Authors and subjects are joined with ", ".
+    ''' on one line. Authors and subjects are joined with ", ", and XML entities are decoded.
     ''' </summary>
     Private Sub nactiopf()
 
@@ -34,7 +34,7 @@ Partial Public Class Form2
 
             While reader.Peek >= 0
 
-                s = reader.ReadLine()
+                s = Net.WebUtility.HtmlDecode(reader.ReadLine())
 
                 If s.Contains("<dc:title>") Then
                     s = s.Replace("<dc:title>", Nothing)
@@ -55,10 +55,9 @@ Partial Public Class Form2
                 If s.Contains("<dc:creator") Then
                     s = s.Replace("<dc:creator>", Nothing)
                     s = s.Replace("</dc:creator>", Nothing)
-                    sindex = s.IndexOf("aut")
-                    ' This skips "aut" plus the two characters after it, so for
-                    ' `opf:role="aut">Jan` the text after `aut">` is kept; it is skipped when
-                    ' "aut" is not found.
+                    sindex = s.IndexOf("aut" & Chr(34) & ">")
+                    ' This skips `aut">`, so for `opf:role="aut">Jan` the text after it is kept; a
+                    ' creator without that role, as zapisopf1 writes it, is kept whole.
                     If sindex > 0 Then s = Mid(s, sindex + 6)
                     If RichTextBox3.Text <> "" Then RichTextBox3.Text = RichTextBox3.Text & ", "
                     RichTextBox3.Text = RichTextBox3.Text & s.Trim
@@ -195,7 +194,8 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Builds a new metadata block from the form fields. The language is always written as cs.
+    ''' Builds a new metadata block from the form fields, escaped for XML. The language is always
+    ''' written as cs.
     ''' </summary>
     Private Function zapisopf1(sr As String)
 
@@ -212,14 +212,14 @@ Partial Public Class Form2
             Dim polozka As String
             Dim radek As String = ""
             radek = radek & "<metadata xmlns:dc=" & Chr(34) & "http://purl.org/dc/elements/1.1/" & Chr(34) & " xmlns:opf=" & Chr(34) & "http://www.idpf.org/2007/opf" & Chr(34) & ">" & Environment.NewLine
-            radek = radek & "<dc:title>" & RichTextBox2.Text & "</dc:title>" & Environment.NewLine
+            radek = radek & "<dc:title>" & Security.SecurityElement.Escape(RichTextBox2.Text) & "</dc:title>" & Environment.NewLine
             ' Every comma in the author list becomes "&amp;" inside a single dc:creator element,
             ' so "A, B" is written as "A&amp; B".
-            radek = radek & "<dc:creator>" & RichTextBox3.Text.Replace(",", "&amp;") & "</dc:creator>" & Environment.NewLine
+            radek = radek & "<dc:creator>" & Security.SecurityElement.Escape(RichTextBox3.Text).Replace(",", "&amp;") & "</dc:creator>" & Environment.NewLine
             If Not RichTextBox4.Text.Contains(",") Then
-                radek = radek & "<dc:subject>" & RichTextBox4.Text & "</dc:subject>" & Environment.NewLine
+                radek = radek & "<dc:subject>" & Security.SecurityElement.Escape(RichTextBox4.Text) & "</dc:subject>" & Environment.NewLine
             Else
-                zbytek = RichTextBox4.Text
+                zbytek = Security.SecurityElement.Escape(RichTextBox4.Text)
                 Try
                     ' Each pass takes the text before the first comma as one subject; "a,b,c"
                     ' gives three dc:subject elements "a", "b" and "c", and spaces after commas
@@ -228,7 +228,7 @@ Partial Public Class Form2
                         Dim i As Integer = zbytek.IndexOf(",")
                         If i <> -1 Then
                             polozka = zbytek.Substring(0, i + 1)
-                            zbytek = zbytek.Replace(polozka, "")
+                            zbytek = zbytek.Substring(i + 1)
                             polozka = polozka.Substring(0, polozka.Length - 1)
                         Else
                             polozka = zbytek
@@ -245,17 +245,17 @@ Partial Public Class Form2
             ' The series index is written only together with a series, and an empty index is
             ' written as "1".
             If RichTextBox6.Text <> "" Then
-                radek = radek & "<meta content=" & Chr(34) & RichTextBox6.Text & Chr(34) & " name=" & Chr(34) & "calibre:series" & Chr(34) & "/>" & Environment.NewLine
+                radek = radek & "<meta content=" & Chr(34) & Security.SecurityElement.Escape(RichTextBox6.Text) & Chr(34) & " name=" & Chr(34) & "calibre:series" & Chr(34) & "/>" & Environment.NewLine
                 If RichTextBox7.Text <> "" Then
-                    radek = radek & "<meta content=" & Chr(34) & RichTextBox7.Text.ToString() & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
+                    radek = radek & "<meta content=" & Chr(34) & Security.SecurityElement.Escape(RichTextBox7.Text.ToString()) & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
                 Else
                     radek = radek & "<meta content=" & Chr(34) & "1" & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
                 End If
             End If
             ' The space after ">" is removed again by Trim when the file is read.
-            radek = radek & "<dc:identifier opf:scheme=" & Chr(34) & "ISBN" & Chr(34) & "> " & RichTextBox5.Text & "</dc:identifier>" & Environment.NewLine
-            radek = radek & "<dc:publisher>" & RichTextBox8.Text & "</dc:publisher>" & Environment.NewLine
-            radek = radek & "<dc:description>" & RichTextBox9.Text & "</dc:description>" & Environment.NewLine
+            radek = radek & "<dc:identifier opf:scheme=" & Chr(34) & "ISBN" & Chr(34) & "> " & Security.SecurityElement.Escape(RichTextBox5.Text) & "</dc:identifier>" & Environment.NewLine
+            radek = radek & "<dc:publisher>" & Security.SecurityElement.Escape(RichTextBox8.Text) & "</dc:publisher>" & Environment.NewLine
+            radek = radek & "<dc:description>" & Security.SecurityElement.Escape(RichTextBox9.Text) & "</dc:description>" & Environment.NewLine
             radek = radek & "<dc:language>cs</dc:language>" & Environment.NewLine
             ' Everything from "<metadata" up to, but not including, "</metadata" is swapped for
             ' radek, so the file's own closing tag closes the new block. If either tag is missing,
@@ -306,6 +306,7 @@ Partial Public Class Form2
             ' program to run.
             Dim sr As New StreamReader(newkniz & "\etool\ofiice.ini")
             fname = sr.ReadLine
+            sr.Close()
 
             Dim startinfo As New ProcessStartInfo
             startinfo.UseShellExecute = False
@@ -322,7 +323,9 @@ Partial Public Class Form2
 
             ODTwin.StartInfo = startinfo
             ODTwin.Start()
-            ' Blocks until the external program exits.
+            ODTwin.BeginOutputReadLine()
+            ODTwin.BeginErrorReadLine()
+            ' Blocks until the external program exits, its output drained meanwhile.
             ODTwin.WaitForExit()
         End If
 
@@ -359,6 +362,7 @@ Partial Public Class Form2
 
             Catch
                 PictureBox5.Image = My.Resources.agt_softwareD_256
+                Return
             End Try
 
         End If

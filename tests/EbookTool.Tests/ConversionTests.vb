@@ -21,7 +21,16 @@ Public Class ConversionTests
     Public Sub Button6MakesTheEpubBesideTheDocument()
         Desk.Run(Sub(d)
                      ToOdt(d, "První odstavec", "Druhý odstavec")
-                     d.Main.Button6.PerformClick()
+                     Dim before As Integer() = Process.GetProcessesByName("java").Select(Function(java) java.Id).ToArray()
+                     ' Java logs each class it loads to standard error, more than a pipe holds; a hung converter is stopped after a minute.
+                     Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", "-Xlog:class+load:stderr")
+                     Using watchdog As New Threading.Timer(Sub(state) Array.ForEach(Process.GetProcessesByName("java").Where(Function(java) Not before.Contains(java.Id)).ToArray(), Sub(java) java.Kill()), Nothing, 60000, Threading.Timeout.Infinite)
+                         Try
+                             d.Main.Button6.PerformClick()
+                         Finally
+                             Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", Nothing)
+                         End Try
+                     End Using
                      Dim epub As String = Path.Combine(d.Docs, "kniha.epub")
                      Assert.Contains("Druhý odstavec", Desk.Pages(epub))
                      Assert.False(File.Exists(Path.Combine(d.Docs, "tmp.epub")))
@@ -115,16 +124,19 @@ Public Class ConversionTests
     Public Sub CancelStopsTheConverterWhileOtherProgramsComeAndGo()
         Desk.Run(Sub(d)
                      ToOdt(d, Enumerable.Repeat("Dlouhý odstavec, který převod zdrží.", 3000).ToArray())
+                     Dim other As Process = Process.Start(New ProcessStartInfo("java", "-XX:+UnlockDiagnosticVMOptions -XX:+PauseAtStartup -version") With {.UseShellExecute = False, .WorkingDirectory = d.Root})
+                     Dim otherRan As Boolean
                      Dim before As Integer() = Process.GetProcessesByName("java").Select(Function(java) java.Id).ToArray()
                      Dim converters As Process() = {}
                      Dim failure As Exception = Nothing
                      Dim churn As Process() = Enumerable.Range(0, 2).Select(Function(number) Process.Start(New ProcessStartInfo("sh", "-c ""while :; do /bin/true; done""") With {.UseShellExecute = False})).ToArray()
                      Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", "-Xint")
-                     Using watch As New System.Windows.Forms.Timer With {.Interval = 200}
+                     ' Cancel is pressed once the converter has begun to write the book.
+                     Using watch As New System.Windows.Forms.Timer With {.Interval = 50}
                          AddHandler watch.Tick, Sub()
                                                     converters = Process.GetProcessesByName("java").Where(Function(java) Not before.Contains(java.Id)).ToArray()
                                                     Dim dialog As EbookTool.Dialog1 = Application.OpenForms.OfType(Of EbookTool.Dialog1).FirstOrDefault()
-                                                    If dialog Is Nothing Or converters.Length = 0 Then Return
+                                                    If dialog Is Nothing Or converters.Length = 0 OrElse Not File.Exists(Path.Combine(d.Docs, "tmp.epub")) Then Return
                                                     watch.Stop()
                                                     Try
                                                         dialog.Cancel_Button.PerformClick()
@@ -138,9 +150,12 @@ Public Class ConversionTests
                          Finally
                              Environment.SetEnvironmentVariable("JAVA_TOOL_OPTIONS", Nothing)
                              Array.ForEach(churn, Sub(running) running.Kill())
+                             otherRan = Not other.HasExited
+                             If otherRan Then other.Kill()
                          End Try
                      End Using
                      Assert.Null(failure)
+                     Assert.True(otherRan, "Cancel stopped another java program too.")
                      Assert.NotEmpty(converters)
                      Assert.All(converters, Sub(java) Assert.True(java.HasExited))
                      Assert.False(File.Exists(Path.Combine(d.Docs, "kniha.epub")))

@@ -121,11 +121,12 @@ Friend Class Desk
         Return Path.Combine(Docs, name & ".docx")
     End Function
 
-    ''' <summary>A small program standing for Sigil or ebook-edit: after a second it notes its folder and arguments in its .log.</summary>
+    ''' <summary>A small program standing for Sigil or ebook-edit: after a second it writes much to standard error, then notes its
+    ''' folder and arguments in its .log; when that output isn't read within 20 s, it ends without the note.</summary>
     Public Function Recorder(name As String) As String
         Dim script As String = Path.Combine(Root, "bin", name)
         Directory.CreateDirectory(Path.GetDirectoryName(script))
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "sleep 1" & vbLf & "{ pwd; printf '%s\n' ""$@""; } > ""$0.log""" & vbLf)
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "sleep 1" & vbLf & "timeout 20 seq 100000 >&2 || exit" & vbLf & "{ pwd; printf '%s\n' ""$@""; } > ""$0.log""" & vbLf)
         Run("chmod", "+x """ & script & """")
         Return script
     End Function

@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Threading
 
 Imports Ionic.Zip
-Imports System.Text
 
 
 Partial Public Class Form2

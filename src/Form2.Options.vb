@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.IO.Compression
-Imports System.Xml
 
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Security.Cryptography.X509Certificates
-Imports System.Security.Permissions
 Imports Ionic.Zip
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form

@@ -47,7 +47,6 @@ Public Class Dialog1
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim sZdroj As String = Label1.Text
         Dim proDirectory As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         Dim ZdrojovaCesta As String = My.Application.Info.DirectoryPath
         ' The first line of java.ini names the java executable to run.

@@ -256,7 +256,6 @@ Partial Public Class Form2
         PictureBox5.Refresh()
         Me.Refresh()
 
-        Dim cesta = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         ' With UseShellExecute off, ebook-edit must be found through the system PATH.
         Dim soub As String = "ebook-edit"
         Dim cesta2 As String
@@ -456,7 +455,7 @@ Partial Public Class Form2
     End Sub
 
     Private Sub mdzs()
-        Dim promena(1)
+        Dim smazat As String
         Dim cesta As String = ""
         Dim soubor = Path.GetDirectoryName(Label3.Text) & "\" & Path.GetFileNameWithoutExtension(Label3.Text) & ".epub"
         Try
@@ -464,20 +463,18 @@ Partial Public Class Form2
             ' loaded.
             If (File.Exists(soubor)) Then
                 Using zip As ZipFile = ZipFile.Read(soubor)
-                    Dim nadresar(2) As String
-                    nadresar(0) = soubor
-                    nadresar(1) = Path.GetTempPath & "\tmp0110301"
+                    Dim slozka As String = Path.GetTempPath & "\tmp0110301"
                     For Each entry As ZipEntry In zip
                         ' Only the package file is extracted, keeping its OEBPS folder, into a
                         ' fixed folder under the temp path.
                         If entry.FileName = "OEBPS/content.opf" Or entry.FileName = "OEBPS/book.opf" Then
-                            entry.Extract(nadresar(1), ExtractExistingFileAction.OverwriteSilently)
+                            entry.Extract(slozka, ExtractExistingFileAction.OverwriteSilently)
                         End If
                     Next
-                    cesta = nadresar(1) & "\OEBPS\book.opf"
-                    promena(1) = Path.GetDirectoryName(cesta) & "\tmp0110301"
+                    cesta = slozka & "\OEBPS\book.opf"
+                    smazat = Path.GetDirectoryName(cesta) & "\tmp0110301"
                     Try
-                        System.IO.Directory.Delete(promena(1), True)
+                        System.IO.Directory.Delete(smazat, True)
                     Catch ex As Exception
 
                     End Try
@@ -488,11 +485,11 @@ Partial Public Class Form2
                         OpenFileDialog5.FileName = cesta
                         nactiopf()
                         Try
-                            System.IO.Directory.Delete(promena(1), True)
+                            System.IO.Directory.Delete(smazat, True)
                         Catch ex As Exception
                         End Try
                     Else
-                        cesta = nadresar(1) & "\OEBPS\content.opf"
+                        cesta = slozka & "\OEBPS\content.opf"
                         If File.Exists(cesta) Then
                             OpenFileDialog5.FileName = cesta
                             nactiopf()
@@ -502,15 +499,14 @@ Partial Public Class Form2
                 End Using
 
             End If
-            promena(1) = Path.GetDirectoryName(cesta) & "\tmp0110301"
         Catch ex As Exception
         End Try
 
         ' The temp extraction folder is removed whatever happened above. Any errors are
         ' ignored, and the metadata boxes keep whatever was loaded.
         Try
-            promena(1) = Path.GetTempPath & "\tmp0110301"
-            System.IO.Directory.Delete(promena(1), True)
+            smazat = Path.GetTempPath & "\tmp0110301"
+            System.IO.Directory.Delete(smazat, True)
         Catch ex As Exception
 
         End Try

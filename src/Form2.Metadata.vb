@@ -125,7 +125,7 @@ Partial Public Class Form2
 
         Dim directory As String = ""
         Dim epub As String = System.IO.Path.GetDirectoryName(Label3.Text) & "\" & System.IO.Path.GetFileNameWithoutExtension(Label3.Text) & ".epub"
-        Dim rozd(1) As Object
+        Dim smazat As String
         Dim tx As String
 
         Try
@@ -134,19 +134,19 @@ Partial Public Class Form2
                 'Take the .opf out of the epub
                 Using zip1 As ZipFile = ZipFile.Read(epub)
                     Dim e As ZipEntry
-                    Dim s() As String = {epub, System.IO.Path.GetTempPath() & "\tmp0110301", Nothing}
+                    Dim slozka As String = System.IO.Path.GetTempPath() & "\tmp0110301"
                     For Each e In zip1
                         ' OverwriteSilently lets extraction succeed when a copy from an earlier
                         ' run is still in the temp folder.
-                        If e.FileName = "OEBPS/content.opf" Or e.FileName = "OEBPS/book.opf" Then e.Extract(s(1), ExtractExistingFileAction.OverwriteSilently)
+                        If e.FileName = "OEBPS/content.opf" Or e.FileName = "OEBPS/book.opf" Then e.Extract(slozka, ExtractExistingFileAction.OverwriteSilently)
                     Next
-                    directory = s(1) & "\OEBPS\book.opf"
+                    directory = slozka & "\OEBPS\book.opf"
 
-                    rozd(1) = System.IO.Path.GetDirectoryName(directory) & "\tmp0110301"
+                    smazat = System.IO.Path.GetDirectoryName(directory) & "\tmp0110301"
 
 
                     Try
-                        System.IO.Directory.Delete(rozd(1), True)
+                        System.IO.Directory.Delete(smazat, True)
                     Catch ex As Exception
                     End Try
 
@@ -158,13 +158,13 @@ Partial Public Class Form2
                         zip1.Save()
                         PictureBox7.Image = My.Resources.apply_256
                         Try
-                            System.IO.Directory.Delete(rozd(1), True)
+                            System.IO.Directory.Delete(smazat, True)
                         Catch ex As Exception
                         End Try
 
                     Else
 
-                        directory = s(1) & "\OEBPS\content.opf"
+                        directory = slozka & "\OEBPS\content.opf"
 
                         If System.IO.File.Exists(directory) Then
                             tx = zapisopf1(directory)
@@ -179,14 +179,13 @@ Partial Public Class Form2
                 End Using
 
             End If
-            rozd(1) = System.IO.Path.GetDirectoryName(directory) & "\tmp0110301"
         Catch ex As Exception
         End Try
         ' The temp folder is removed whether or not the write succeeded, and errors here are
         ' ignored.
         Try
-            rozd(1) = System.IO.Path.GetTempPath() & "\tmp0110301"
-            System.IO.Directory.Delete(rozd(1), True)
+            smazat = System.IO.Path.GetTempPath() & "\tmp0110301"
+            System.IO.Directory.Delete(smazat, True)
         Catch ex As Exception
         End Try
 
@@ -246,7 +245,7 @@ Partial Public Class Form2
             If RichTextBox6.Text <> "" Then
                 radek = radek & "<meta content=" & Chr(34) & Security.SecurityElement.Escape(RichTextBox6.Text) & Chr(34) & " name=" & Chr(34) & "calibre:series" & Chr(34) & "/>" & Environment.NewLine
                 If RichTextBox7.Text <> "" Then
-                    radek = radek & "<meta content=" & Chr(34) & Security.SecurityElement.Escape(RichTextBox7.Text.ToString()) & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
+                    radek = radek & "<meta content=" & Chr(34) & Security.SecurityElement.Escape(RichTextBox7.Text) & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
                 Else
                     radek = radek & "<meta content=" & Chr(34) & "1" & Chr(34) & " name=" & Chr(34) & "calibre:series_index" & Chr(34) & "/>" & Environment.NewLine
                 End If
@@ -389,20 +388,17 @@ Partial Public Class Form2
     Public Sub Fontuvozov()
 
         Dim svjm As String
-        Dim rozd(1) As Object
+        Dim smazat As String
         Dim txs As String
 
         Dim epub As String = System.IO.Path.GetDirectoryName(Label3.Text) & "\" & System.IO.Path.GetFileNameWithoutExtension(Label3.Text) & ".epub"
-        rozd(0) = epub
-        rozd(1) = System.IO.Path.GetTempPath() & "tmp0110301"
-        svjm = ""
-        svjm = rozd(1) + "\OEBPS\styles\styles1.css"
-        rozd(1) = System.IO.Path.GetDirectoryName(svjm) & "tmp0110301"
+        smazat = System.IO.Path.GetTempPath() & "tmp0110301"
+        svjm = smazat + "\OEBPS\styles\styles1.css"
+        smazat = System.IO.Path.GetDirectoryName(svjm) & "tmp0110301"
 
         If System.IO.File.Exists(epub) Then
             Using zip1 As ZipFile = ZipFile.Read(epub)
-                rozd(0) = epub
-                rozd(1) = System.IO.Path.GetTempPath() & "tmp0110301"
+                smazat = System.IO.Path.GetTempPath() & "tmp0110301"
                 ' Nothing here catches a missing file, so ReadAllText throws to the caller.
                 txs = System.IO.File.ReadAllText(svjm)
                 txs = txs.Replace("'", Chr(34))
@@ -413,7 +409,7 @@ Partial Public Class Form2
         End If
         Try
 
-            System.IO.Directory.Delete(rozd(1), True)
+            System.IO.Directory.Delete(smazat, True)
             ' Reached only when the delete succeeds, so Form5 stays open if the delete fails.
             Form5.Close()
         Catch ex As Exception

@@ -132,7 +132,6 @@ Partial Public Class Form2
         End If
 
 
-        local = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         ' config.xml is scanned line by line with substring tests, not parsed as XML. It only
         ' reads correctly in the one-option-per-line layout that zmeny writes.
         If System.IO.File.Exists(local & "\etool\config.xml") Then
@@ -355,10 +354,7 @@ Partial Public Class Form2
         startinfo.RedirectStandardError = True
         startinfo.CreateNoWindow = True
         startinfo.FileName = "ebook-edit"
-        slinka = " --version"
-
-
-        startinfo.Arguments = slinka
+        startinfo.Arguments = " --version"
         Try
             proces.StartInfo = startinfo
             proces.Start()

@@ -195,12 +195,12 @@ Partial Public Class Form2
     ''' Builds a new metadata block from the form fields, escaped for XML. The language is always
     ''' written as cs.
     ''' </summary>
-    Private Function zapisopf1(sr As String)
+    Private Function zapisopf1(soubor As String)
 
         Try
 
             Dim txs As String = ""
-            txs = System.IO.File.ReadAllText(sr)
+            txs = System.IO.File.ReadAllText(soubor)
             '*********************************************************************************************
             'remove matadata from txs to tx
             Dim tx As String
@@ -299,10 +299,10 @@ Partial Public Class Form2
 
 
             Dim fname As String
-            Dim newkniz As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+            Dim cesta As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
             ' The first line of ofiice.ini under LocalApplicationData\etool holds the path of the
             ' program to run.
-            Dim sr As New StreamReader(newkniz & "\etool\ofiice.ini")
+            Dim sr As New StreamReader(cesta & "\etool\ofiice.ini")
             fname = sr.ReadLine
             sr.Close()
 
